@@ -13,7 +13,7 @@ Public Class Form1
         tvPassos.Nodes.Add(New TreeNode("PASSOS"))
 
         For Each salesDirectory In salesDirectoryArr
-            tvPassos.Nodes(0).Nodes.Add(New TreeNode(salesDirectory.ToString))
+            tvPassos.Nodes(0).Nodes.Add(New TreeNode(salesDirectory.Name))
         Next salesDirectory
         tvPassos.Sort()
         tvPassos.Nodes(0).Expand()
@@ -66,14 +66,14 @@ Public Class Form1
                 txtComentário.Clear()
             End If
             If Strings.Left(e.Node.Text, 1) <> "!" Then
-                picPasso.Image = System.Drawing.Image.FromFile(DiretoriaFicheiro & ".png")
+                picPasso.Image = System.Drawing.Image.FromFile((DiretoriaFicheiro & ".png").Replace("\", Path.DirectorySeparatorChar))
                 ' Each newly shown image starts unzoomed.
                 sngZoom = 1
             Else
                 picPasso.Image = Nothing
                 ' Removes the "!" to rebuild the tool's file name.
                 DiretoriaFicheiro = Application.StartupPath & DIR1 & e.Node.Parent.Text & "\" & Strings.Right(e.Node.Text, e.Node.Text.Length - 1)
-                Process.Start(DiretoriaFicheiro)
+                Process.Start(DiretoriaFicheiro & ".exe")
             End If
         Else
             picPasso.Image = Nothing
@@ -93,7 +93,7 @@ Public Class Form1
             Dim novaWidth As Long
             Dim novaHeight As Long
             ' Reloads the PNG every time so each zoom crops the original, not the last crop.
-            novaImagemLocal = New Bitmap(image.FromFile(DiretoriaFicheiro))
+            novaImagemLocal = New Bitmap(image.FromFile(DiretoriaFicheiro.Replace("\", Path.DirectorySeparatorChar)))
             novaImagem = New Bitmap(picPasso.Width, picPasso.Height) 'nova imagem com as dimensões do PictureBox
 
             grafico = Graphics.FromImage(novaImagem) ''novo gráfico
@@ -184,6 +184,5 @@ Public Class Form1
     Private Sub txtComentário_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtComentário.TextChanged
         ' The hidden box shares the note's font, so its height is one text line.
         SplitInformação.SplitterDistance = txtComentário.Lines.Length * txtTamanhoLinhaTexto.ClientSize.Height
-        txtComentário.AutoSize = True
     End Sub
 End Class

@@ -82,7 +82,7 @@ Public Class Form1
 
     End Sub
     Private Sub atualizarImagem(ByVal x As Long, ByVal y As Long)
-        If Not IsNothing(tvPassos2.SelectedNode) AndAlso Not IsNothing(tvPassos2.SelectedNode.Parent) Then
+        If Not IsNothing(tvPassos2.SelectedNode) AndAlso Not IsNothing(tvPassos2.SelectedNode.Parent) AndAlso Strings.Left(tvPassos2.SelectedNode.Text, 1) <> "!" Then
             Dim novaImagem As Bitmap
             Dim novaImagemLocal As Bitmap
             Dim grafico As Graphics
@@ -93,7 +93,9 @@ Public Class Form1
             Dim novaWidth As Long
             Dim novaHeight As Long
             ' Reloads the PNG every time so each zoom crops the original, not the last crop.
-            novaImagemLocal = New Bitmap(image.FromFile(DiretoriaFicheiro.Replace("\", Path.DirectorySeparatorChar)))
+            Using imagemFicheiro As Image = image.FromFile(DiretoriaFicheiro.Replace("\", Path.DirectorySeparatorChar))
+                novaImagemLocal = New Bitmap(imagemFicheiro)
+            End Using
             novaImagem = New Bitmap(picPasso.Width, picPasso.Height) 'nova imagem com as dimensões do PictureBox
 
             grafico = Graphics.FromImage(novaImagem) ''novo gráfico
@@ -133,10 +135,14 @@ Public Class Form1
             'com essas duas variáveis, desenhamos a imagem no novo gráfico
             novaPercurso = New Rectangle(0, 0, picPasso.Width, picPasso.Height)
             grafico.DrawImage(novaImagemLocal, novaPercurso, areaPicPasso, GraphicsUnit.Pixel)
+            grafico.Dispose()
 
             'mostramos a imagem no PictureBox
+            Dim imagemAntiga As Image = picPasso.Image
             picPasso.Image = novaImagem
+            If Not IsNothing(imagemAntiga) Then imagemAntiga.Dispose()
             picPasso.SizeMode = PictureBoxSizeMode.Zoom
+            novaImagemLocal.Dispose()
             novaImagemLocal = Nothing
             novaImagem = Nothing
         End If

@@ -157,7 +157,12 @@ Public Class Form1Testes
         Abrir()
         EscolherPasso("Impressora", "!x")
         Assert.Equal("nota x", Controlo(Of RichTextBox)("txtComentário").Text)
-        Assert.Null(Controlo(Of PictureBox)("picPasso").Image)
+        Dim imagem = Controlo(Of PictureBox)("picPasso")
+        Assert.Null(imagem.Image)
+        ' A click on the box while a tool is picked has no PNG to zoom and leaves it empty.
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(imagem,
+            {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+        Assert.Null(imagem.Image)
         Dim limite = Date.Now.AddSeconds(10)
         While Not File.Exists(marca) AndAlso Date.Now < limite
             Threading.Thread.Sleep(100)

@@ -6,15 +6,15 @@ Public Class Form1
     Dim sngZoom As Single
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim salesDirectoryInfo As New DirectoryInfo(Application.StartupPath & DIR1)
-        Dim salesDirectoryArr() As DirectoryInfo = salesDirectoryInfo.GetDirectories()
-        Dim salesDirectory As DirectoryInfo
+        Dim diretoriaPassos As New DirectoryInfo(Application.StartupPath & DIR1)
+        Dim diretoriasTopicos() As DirectoryInfo = diretoriaPassos.GetDirectories()
+        Dim diretoriaTopico As DirectoryInfo
         tvPassos.Nodes.Clear()
         tvPassos.Nodes.Add(New TreeNode("PASSOS"))
 
-        For Each salesDirectory In salesDirectoryArr
-            tvPassos.Nodes(0).Nodes.Add(New TreeNode(salesDirectory.Name))
-        Next salesDirectory
+        For Each diretoriaTopico In diretoriasTopicos
+            tvPassos.Nodes(0).Nodes.Add(New TreeNode(diretoriaTopico.Name))
+        Next diretoriaTopico
         tvPassos.Sort()
         tvPassos.Nodes(0).Expand()
         ' Height fits the root row, one row per topic and half a row of margin, e.g. 20 px rows
@@ -28,11 +28,11 @@ Public Class Form1
             tvPassos2.Nodes.Clear()
 
             tvPassos2.Nodes.Add(New TreeNode(e.Node.Text))
-            Dim salesDirectoryInfo As New DirectoryInfo(Application.StartupPath & DIR1 & e.Node.Text)
+            Dim diretoriaTopico As New DirectoryInfo(Application.StartupPath & DIR1 & e.Node.Text)
             Dim ficheirosPNG As FileInfo()
             Dim ficheiro As FileInfo
 
-            ficheirosPNG = salesDirectoryInfo.GetFiles()
+            ficheirosPNG = diretoriaTopico.GetFiles()
             For Each ficheiro In ficheirosPNG
                 If ficheiro.Extension = ".png" Then
                     ' Drops the extension, e.g. "passo1.png" gives InStr 7 and keeps "passo1". The

@@ -2,11 +2,11 @@ Imports System.IO
 Imports System.Environment
 Imports System.Drawing.Image
 Public Class Form1
-    Const DIR1 = "\Passos\"
+    Const DIR_PASSOS = "\Passos\"
     Dim sngZoom As Single
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim diretoriaPassos As New DirectoryInfo(Application.StartupPath & DIR1)
+        Dim diretoriaPassos As New DirectoryInfo(Application.StartupPath & DIR_PASSOS)
         Dim diretoriasTopicos() As DirectoryInfo = diretoriaPassos.GetDirectories()
         Dim diretoriaTopico As DirectoryInfo
         tvPassos.Nodes.Clear()
@@ -28,7 +28,7 @@ Public Class Form1
             tvPassos2.Nodes.Clear()
 
             tvPassos2.Nodes.Add(New TreeNode(e.Node.Text))
-            Dim diretoriaTopico As New DirectoryInfo(Application.StartupPath & DIR1 & e.Node.Text)
+            Dim diretoriaTopico As New DirectoryInfo(Application.StartupPath & DIR_PASSOS & e.Node.Text)
             Dim ficheirosPNG As FileInfo()
             Dim ficheiro As FileInfo
 
@@ -57,7 +57,7 @@ Public Class Form1
     Private Sub tvPassos2_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvPassos2.AfterSelect
         If Not IsNothing(e.Node.Parent) Then
 
-            Dim DiretoriaFicheiro As String = Application.StartupPath & DIR1 & e.Node.Parent.Text & "\" & e.Node.Text
+            Dim DiretoriaFicheiro As String = Application.StartupPath & DIR_PASSOS & e.Node.Parent.Text & "\" & e.Node.Text
             ' Note files use the node text as it stands, so a tool's note keeps the "!" in its
             ' name, matching the save path.
             If My.Computer.FileSystem.FileExists(DiretoriaFicheiro & ".txt") Then
@@ -72,7 +72,7 @@ Public Class Form1
             Else
                 picPasso.Image = Nothing
                 ' Removes the "!" to rebuild the tool's file name.
-                DiretoriaFicheiro = Application.StartupPath & DIR1 & e.Node.Parent.Text & "\" & Strings.Right(e.Node.Text, e.Node.Text.Length - 1)
+                DiretoriaFicheiro = Application.StartupPath & DIR_PASSOS & e.Node.Parent.Text & "\" & Strings.Right(e.Node.Text, e.Node.Text.Length - 1)
                 Process.Start(DiretoriaFicheiro & ".exe")
             End If
         Else
@@ -88,7 +88,7 @@ Public Class Form1
             Dim grafico As Graphics
             Dim novaPercurso As Rectangle
             Dim areaPicPasso As Rectangle
-            Dim DiretoriaFicheiro As String = Application.StartupPath & DIR1 & tvPassos2.SelectedNode.Parent.Text & "\" & tvPassos2.SelectedNode.Text & ".png"
+            Dim DiretoriaFicheiro As String = Application.StartupPath & DIR_PASSOS & tvPassos2.SelectedNode.Parent.Text & "\" & tvPassos2.SelectedNode.Text & ".png"
 
             Dim novaWidth As Long
             Dim novaHeight As Long
@@ -183,7 +183,7 @@ Public Class Form1
         If IsNothing(tvPassos2.SelectedNode) OrElse IsNothing(tvPassos2.SelectedNode.Parent) Then
             Exit Sub
         End If
-        Dim DiretoriaFicheiro As String = Application.StartupPath & DIR1 & tvPassos2.SelectedNode.Parent.Text & "\" & tvPassos2.SelectedNode.Text & ".txt"
+        Dim DiretoriaFicheiro As String = Application.StartupPath & DIR_PASSOS & tvPassos2.SelectedNode.Parent.Text & "\" & tvPassos2.SelectedNode.Text & ".txt"
         File.WriteAllText(DiretoriaFicheiro, txtComentário.Text)
     End Sub
 

@@ -29,11 +29,11 @@ Public Class Form1
 
             tvPassos2.Nodes.Add(New TreeNode(e.Node.Text))
             Dim diretoriaTopico As New DirectoryInfo(Application.StartupPath & DIR_PASSOS & e.Node.Text)
-            Dim ficheirosPNG As FileInfo()
+            Dim ficheiros As FileInfo()
             Dim ficheiro As FileInfo
 
-            ficheirosPNG = diretoriaTopico.GetFiles()
-            For Each ficheiro In ficheirosPNG
+            ficheiros = diretoriaTopico.GetFiles()
+            For Each ficheiro In ficheiros
                 If ficheiro.Extension = ".png" Then
                     ' Drops the extension, e.g. "passo1.png" gives InStr 7 and keeps "passo1". The
                     ' comparison is case-sensitive, so ".PNG" files are not listed.

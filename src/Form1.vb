@@ -86,8 +86,8 @@ Public Class Form1
             Dim novaImagem As Bitmap
             Dim novaImagemLocal As Bitmap
             Dim grafico As Graphics
-            Dim novaPercurso As Rectangle
-            Dim areaPicPasso As Rectangle
+            Dim areaDestino As Rectangle
+            Dim areaCorte As Rectangle
             Dim DiretoriaFicheiro As String = Application.StartupPath & DIR_PASSOS & tvPassos2.SelectedNode.Parent.Text & "\" & tvPassos2.SelectedNode.Text & ".png"
 
             Dim novaWidth As Long
@@ -126,15 +126,15 @@ Public Class Form1
                 ElseIf top + novaHeight > novaImagemLocal.Height Then
                     top = novaImagemLocal.Height - novaHeight
                 End If
-                areaPicPasso = New Rectangle(Left, top, novaWidth, novaHeight)
+                areaCorte = New Rectangle(Left, top, novaWidth, novaHeight)
 
             Else
-                areaPicPasso = New Rectangle(0, 0, novaImagemLocal.Width * sngZoom, novaImagemLocal.Height * sngZoom)
+                areaCorte = New Rectangle(0, 0, novaImagemLocal.Width * sngZoom, novaImagemLocal.Height * sngZoom)
             End If
 
             'com essas duas variáveis, desenhamos a imagem no novo gráfico
-            novaPercurso = New Rectangle(0, 0, picPasso.Width, picPasso.Height)
-            grafico.DrawImage(novaImagemLocal, novaPercurso, areaPicPasso, GraphicsUnit.Pixel)
+            areaDestino = New Rectangle(0, 0, picPasso.Width, picPasso.Height)
+            grafico.DrawImage(novaImagemLocal, areaDestino, areaCorte, GraphicsUnit.Pixel)
             grafico.Dispose()
 
             'mostramos a imagem no PictureBox

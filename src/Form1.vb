@@ -93,7 +93,7 @@ Public Class Form1
             Dim novaWidth As Long
             Dim novaHeight As Long
             ' Reloads the PNG every time so each zoom crops the original, not the last crop.
-            Using imagemFicheiro As Image = image.FromFile(DiretoriaFicheiro.Replace("\", Path.DirectorySeparatorChar))
+            Using imagemFicheiro As Image = Image.FromFile(DiretoriaFicheiro.Replace("\", Path.DirectorySeparatorChar))
                 novaImagemLocal = New Bitmap(imagemFicheiro)
             End Using
             novaImagem = New Bitmap(picPasso.Width, picPasso.Height) 'nova imagem com as dimensões do PictureBox
